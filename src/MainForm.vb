@@ -114,7 +114,7 @@ Public Class MainForm
                                     NewLi.SubItems.Add(Ci.Camera)
                                 Else
                                     NewLi.SubItems.Add(Files(J).Name)
-                                    NewLi.SubItems.Add("Could not find photo date.")
+                                    NewLi.SubItems.Add(If(Ci.Camera = "", "Could not find photo date.", Ci.Camera))
                                 End If
 
                                 ' Dated files start checked unless their name already counts as
@@ -262,7 +262,7 @@ Public Class MainForm
             Catch ex As Exception
                 ' Ci may already exist with its thumbnail if the failure came after it was built.
                 ' Otherwise a placeholder without a bitmap is made so the row still gets a Tag.
-                If Ci Is Nothing Then Ci = New CachedImage(Fi.FullName, "", Nothing)
+                If Ci Is Nothing Then Ci = New CachedImage(Fi.FullName, "")
                 Ci.Camera = "Failed to read Exif."
                 Ci.NewName = Fi.Name.ToLower
                 Return Ci
@@ -378,8 +378,8 @@ Public Class MainForm
         ' The row is found from the position of the last MouseDown, stored by Lv_MouseDown.
         Dim O As ListViewItem = Lv.GetItemAt(ListViewLastX, ListViewLastY)
         If O IsNot Nothing Then
-            ' The check box flips only when mDoubleClickToggle is False.
-            If mDoubleClickToggle = False Then 'False means ignore
+            ' The check box flips only when mDoubleClickToggle is True.
+            If mDoubleClickToggle Then 'False means ignore
                 O.Checked = Not O.Checked
             End If
             If mDoubleClickView Then 'true means view
