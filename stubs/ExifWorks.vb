@@ -29,9 +29,9 @@ Public Class ExifWorks
                 Dim D As Date
                 If Dir.TryGetDateTime(ExifDirectoryBase.TagDateTimeOriginal, D) Then
                     ' SubSecTimeOriginal holds the digits of the fraction of a second: "25" is 250 ms.
-                    Dim SubSec As String = Dir.GetString(ExifDirectoryBase.TagSubsecondTimeOriginal)
-                    If SubSec IsNot Nothing AndAlso IsNumeric(SubSec.Trim) Then
-                        D = D.AddMilliseconds(CInt(SubSec.Trim.PadRight(3, "0"c).Substring(0, 3)))
+                    Dim SubSec As String = If(Dir.GetString(ExifDirectoryBase.TagSubsecondTimeOriginal), "").Trim
+                    If IsNumeric(SubSec) Then
+                        D = D.AddMilliseconds(CInt(SubSec.PadRight(3, "0"c).Substring(0, 3)))
                     End If
                     Return D
                 End If
