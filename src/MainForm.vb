@@ -378,8 +378,8 @@ Public Class MainForm
         ' The row is found from the position of the last MouseDown, stored by Lv_MouseDown.
         Dim O As ListViewItem = Lv.GetItemAt(ListViewLastX, ListViewLastY)
         If O IsNot Nothing Then
-            ' The check box flips only when mDoubleClickToggle is True.
-            If mDoubleClickToggle Then 'False means ignore
+            ' The list flips the check box on a double-click itself; this flips it back when the setting is off.
+            If mDoubleClickToggle = False Then 'False means ignore
                 O.Checked = Not O.Checked
             End If
             If mDoubleClickView Then 'true means view

@@ -114,15 +114,28 @@ Public Class MainFormTests
         Dim F As MainForm = OpenFolder(New MainForm, PhotoFolder("dated.jpg"))
         Dim Li As ListViewItem = F.Lv.Items(0)
         F.mDoubleClickView = False
-        SetField(F, "ListViewLastX", Li.Bounds.X + 5)
-        SetField(F, "ListViewLastY", Li.Bounds.Y + 5)
 
         F.mDoubleClickToggle = False
-        Raise(F, "Lv_MouseDoubleClick", DoubleClick)
+        DoubleClickRow(F.Lv, Li)
         Assert.True(Li.Checked)
         F.mDoubleClickToggle = True
-        Raise(F, "Lv_MouseDoubleClick", DoubleClick)
+        DoubleClickRow(F.Lv, Li)
         Assert.False(Li.Checked)
+    End Sub
+
+    ''' <summary>
+    ''' Double-clicks the row's new name as the list gets it from the mouse. Mono's list takes the
+    ''' mouse in an inner control, which flips the check box on the second click and then raises the
+    ''' list's MouseDown and MouseDoubleClick at the pointer's position, so the pointer is moved there.
+    ''' </summary>
+    Private Sub DoubleClickRow(ByVal Lv As ListView, ByVal Li As ListViewItem)
+        Dim Items As Control = GetField(Lv, "item_control")
+        Cursor.Position = Lv.PointToScreen(Li.SubItems(1).Bounds.Location + New Size(5, 5))
+        Dim At As Point = Items.PointToClient(Cursor.Position)
+        Dim E As New MouseEventArgs(MouseButtons.Left, 2, At.X, At.Y, 0)
+        For Each Handler As String In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(Handler, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(Items, New Object() {E})
+        Next
     End Sub
 
     <Fact>
