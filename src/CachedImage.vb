@@ -136,7 +136,8 @@ Public Class CachedImage
     End Sub
 
     ''' <summary>
-    ''' Scales by the longer side. Callers pass only bitmaps that exceed the bounds.
+    ''' Scales by the longer side; a wide bitmap scales by whichever side keeps both within the bounds.
+    ''' Callers pass only bitmaps that exceed the bounds.
     ''' </summary>
     Private Function FixSize(ByVal B As Bitmap) As Bitmap
         Dim NewHeight As Integer
@@ -147,7 +148,7 @@ Public Class CachedImage
             Dim R As Bitmap
 
             ' For example, 3000x1500 gives a ratio of about 0.0733 and a result of 220x110.
-            WidthRatio = ImageWidth / B.Width
+            WidthRatio = Math.Min(ImageWidth / B.Width, ImageHeight / B.Height)
             NewWidth = CInt(B.Width * WidthRatio)
             NewHeight = CInt(B.Height * WidthRatio)
 

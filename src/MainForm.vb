@@ -36,14 +36,14 @@ Public Class MainForm
     End Sub
 
     ''' <summary>
-    ''' True when any row in the list, checked or not, has a CachedImage whose Filename equals Name,
-    ''' ignoring case.
+    ''' True when a checked row in the list has a CachedImage whose Filename equals Name, ignoring
+    ''' case.
     ''' </summary>
     Private Function FileIsSelected(ByVal Name As String) As Boolean
         For Each Li As ListViewItem In Lv.Items
             Dim Ci As CachedImage = Li.Tag
             Dim O As String = Ci.Filename
-            If String.Compare(O, Name, True) = 0 Then
+            If Li.Checked AndAlso String.Compare(O, Name, True) = 0 Then
                 Return True
             End If
         Next
@@ -72,10 +72,16 @@ Public Class MainForm
         ElseIf Fi.Exists = False Then
             Me.Text = "PhotoName - The selected folder does not exist."
         Else
-            ' mCurrentDir changes only when the folder exists. After a failed read it still points
-            ' to the previous folder, and LoadSubFolders then lists that folder.
-            mCurrentDir = Fi
-            Dim Files() As System.IO.FileInfo = Fi.GetFiles
+            ' mCurrentDir changes only when the folder exists and its files can be read. After a failed
+            ' read it still points to the previous folder, and LoadSubFolders then lists that folder.
+            Dim Files() As System.IO.FileInfo
+            Try
+                Files = Fi.GetFiles
+                mCurrentDir = Fi
+            Catch ex As Exception
+                Files = Nothing
+                Me.Text = "PhotoName - The selected folder can not be read."
+            End Try
             If Files IsNot Nothing Then
                 If Files.Length > 0 Then
 

@@ -40,7 +40,7 @@ Public Class GalleryTests
     Public Sub RenamedAndSelectedGalleriesTakeTheirOwnPhotos()
         Assert.Equal({Path.Combine(Folder, "20240101120000_0000.jpg")}, CallPrivate(F, "GetRenamedImages"))
         Dim Selected() As String = CallPrivate(F, "GetSelectedImages")
-        Assert.Equal({"dated.jpg", "nodate.jpg"}, Selected.Select(Function(S) Path.GetFileName(S)).OrderBy(Function(S) S))
+        Assert.Equal({"dated.jpg"}, Selected.Select(Function(S) Path.GetFileName(S)))
     End Sub
 
     <Fact>

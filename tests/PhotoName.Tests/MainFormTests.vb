@@ -4,6 +4,12 @@ Imports PhotoName
 Public Class MainFormTests
     Private ReadOnly DoubleClick As New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0)
 
+    Private Declare Function chmod Lib "libc" (ByVal Path As String, ByVal Mode As Integer) As Integer
+    ''' <summary>
+    ''' Changes the user that this thread's file access is checked as, so a folder can deny even root.
+    ''' </summary>
+    Private Declare Function setfsuid Lib "libc" (ByVal Uid As Integer) As Integer
+
     <Fact>
     Public Sub ListsEachPhotoWithItsProposedNameAndRemark()
         Dim Folder As String = PhotoFolder("dated.jpg", "nodate.jpg", "text.jpg", "dated.jpg=20240101120000_0000.jpg")
@@ -145,6 +151,9 @@ Public Class MainFormTests
         Directory.CreateDirectory(Path.Combine(Subfolder, "inner"))
         File.Copy(Path.Combine(Folder, "nodate.jpg"), Path.Combine(Subfolder, "a.JPEG"))
         File.WriteAllText(Path.Combine(Subfolder, "b.txt"), "")
+        Dim Locked As String = Path.Combine(Folder, "locked")
+        Directory.CreateDirectory(Locked)
+        chmod(Locked, 0)
         Dim F As MainForm = OpenFolder(New MainForm, Folder)
 
         Dim SubRow As ListViewItem = Row(F.lvFolders, "sub")
@@ -163,6 +172,20 @@ Public Class MainFormTests
         Raise(F, "lvFolders_MouseDoubleClick", DoubleClick)
         Assert.Equal(Folder, F.txtFolder.Text)
         Assert.Equal("nodate.jpg", F.Lv.Items(0).Text)
+
+        ' A folder that can't be read is reported, and the window stays on the folder before it.
+        Dim LockedRow As ListViewItem = Row(F.lvFolders, "locked")
+        SetField(F, "LvFoldLastX", LockedRow.Bounds.X + 5)
+        SetField(F, "LvFoldLastY", LockedRow.Bounds.Y + 5)
+        Dim User As Integer = setfsuid(65534)
+        Try
+            Raise(F, "lvFolders_MouseDoubleClick", DoubleClick)
+        Finally
+            setfsuid(User)
+        End Try
+        Assert.Equal("PhotoName - The selected folder can not be read.", F.Text)
+        Assert.True(F.btnBrowse.Enabled)
+        Assert.NotNull(Row(F.lvFolders, "sub"))
     End Sub
 
     <Fact>

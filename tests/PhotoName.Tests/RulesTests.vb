@@ -31,6 +31,7 @@ Public Class RulesTests
     <Theory>
     <InlineData(3000, 1500, 220, 110)>
     <InlineData(1200, 1600, 120, 160)>
+    <InlineData(1000, 900, 178, 160)>
     <InlineData(500, 500, 160, 160)>
     <InlineData(100, 50, 100, 50)>
     Public Sub ThumbnailsShrinkToTheirBounds(ByVal W As Integer, ByVal H As Integer, ByVal NewW As Integer, ByVal NewH As Integer)
