@@ -175,11 +175,8 @@ Public Class CachedImage
             Return R
         Else
             Dim R As Bitmap
-            Dim Ratio As Double
             ' Square images always become 160x160, whatever their original size.
             R = New Bitmap(ImageHeight, ImageHeight)
-
-            Ratio = B.Width / R.Width
 
             Using Gr As Graphics = Graphics.FromImage(R)
                 Gr.SmoothingMode = System.Drawing.Drawing2D.SmoothingMode.AntiAlias

@@ -42,8 +42,7 @@ Public Class MainForm
     Private Function FileIsSelected(ByVal Name As String) As Boolean
         For Each Li As ListViewItem In Lv.Items
             Dim Ci As CachedImage = Li.Tag
-            Dim O As String = Ci.Filename
-            If Li.Checked AndAlso String.Compare(O, Name, True) = 0 Then
+            If Li.Checked AndAlso String.Compare(Ci.Filename, Name, True) = 0 Then
                 Return True
             End If
         Next
@@ -127,7 +126,7 @@ Public Class MainForm
                                 ' renamed. Undated files always start unchecked. Setting Checked
                                 ' fires ItemCheck, which colours the row.
                                 If R Then
-                                    NewLi.Checked = Not Glb.FileIsRenamed((Files(J)))
+                                    NewLi.Checked = Not Glb.FileIsRenamed(Files(J))
                                 Else
                                     NewLi.Checked = R
                                 End If
